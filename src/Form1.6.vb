@@ -135,26 +135,6 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Percent-encodes control characters, space (32), double quote (34) and DEL (127) as two
-    ''' uppercase hex digits. A space becomes "%20" and a quote becomes "%22". Other characters,
-    ''' including those above 127, pass through unchanged. This keeps spaces and quotes from
-    ''' splitting or closing the command-line argument.
-    ''' </summary>
-    Private Function MailArgument(ByVal url As String) As String
-        Dim sb As New System.Text.StringBuilder()
-        For Each c As Char In url
-            Dim code As Integer = AscW(c)
-            ' Codes 0 to 32 cover every control character and the space.
-            If code <= 32 OrElse code = 34 OrElse code = 127 Then
-                sb.Append("%" & code.ToString("X2"))
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString()
-    End Function
-
-    ''' <summary>
     ''' Same rules as HtmlViewer1_Navigating and the same shared counter.
     ''' </summary>
     Private Sub HtmlViewer2_Navigating(ByVal sender As System.Object, ByVal e As OpenNETCF.Windows.Forms.WebBrowserNavigatingEventArgs) Handles HtmlViewer2.Navigating

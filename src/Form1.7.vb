@@ -48,13 +48,13 @@ Partial Public Class Form1
         ' Looks only at the last three characters (four for MPEG) of the trimmed, uppercased URL.
         ' No dot is required, and the test sees the end of the whole URL, including any query
         ' string.
-        If Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Right(UCase(Trim(e.Url)), 3) = "MSI" Or Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
-            Right(UCase(Trim(e.Url)), 3) = "DOC" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMA" Or Right(UCase(Trim(e.Url)), 3) = "MPG" Or Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMV" Or Right(UCase(Trim(e.Url)), 3) = "WAV" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "GIF" Or Right(UCase(Trim(e.Url)), 3) = "TIF" Or Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
-            Right(UCase(Trim(e.Url)), 3) = "TXT" Or Right(UCase(Trim(e.Url)), 3) = "DOT" Or Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
-            Right(UCase(Trim(e.Url)), 3) = "PDF" Or Right(UCase(Trim(e.Url)), 3) = "DLL" Or Right(UCase(Trim(e.Url)), 3) = "XLS" Then
+        If Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             ' The prompt appears only when this is the second counted event. Any other count
             ' leaves without prompting and without resetting the counter.
             If event_count <> 2 Then Exit Sub
@@ -80,13 +80,13 @@ Partial Public Class Form1
             event_count = 0
             Exit Sub
         End If
-        If Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Right(UCase(Trim(e.Url)), 3) = "MSI" Or Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
-            Right(UCase(Trim(e.Url)), 3) = "DOC" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMA" Or Right(UCase(Trim(e.Url)), 3) = "MPG" Or Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMV" Or Right(UCase(Trim(e.Url)), 3) = "WAV" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "GIF" Or Right(UCase(Trim(e.Url)), 3) = "TIF" Or Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
-            Right(UCase(Trim(e.Url)), 3) = "TXT" Or Right(UCase(Trim(e.Url)), 3) = "DOT" Or Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
-            Right(UCase(Trim(e.Url)), 3) = "PDF" Or Right(UCase(Trim(e.Url)), 3) = "DLL" Or Right(UCase(Trim(e.Url)), 3) = "XLS" Then
+        If Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             If event_count <> 2 Then Exit Sub
             Dim doit As Integer = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
             If doit = MsgBoxResult.Yes Then
@@ -109,13 +109,13 @@ Partial Public Class Form1
             event_count = 0
             Exit Sub
         End If
-        If Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Right(UCase(Trim(e.Url)), 3) = "MSI" Or Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
-            Right(UCase(Trim(e.Url)), 3) = "DOC" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMA" Or Right(UCase(Trim(e.Url)), 3) = "MPG" Or Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMV" Or Right(UCase(Trim(e.Url)), 3) = "WAV" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "GIF" Or Right(UCase(Trim(e.Url)), 3) = "TIF" Or Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
-            Right(UCase(Trim(e.Url)), 3) = "TXT" Or Right(UCase(Trim(e.Url)), 3) = "DOT" Or Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
-            Right(UCase(Trim(e.Url)), 3) = "PDF" Or Right(UCase(Trim(e.Url)), 3) = "DLL" Or Right(UCase(Trim(e.Url)), 3) = "XLS" Then
+        If Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             If event_count <> 2 Then Exit Sub
             Dim doit As Integer = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
             If doit = MsgBoxResult.Yes Then
@@ -138,13 +138,13 @@ Partial Public Class Form1
             event_count = 0
             Exit Sub
         End If
-        If Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Right(UCase(Trim(e.Url)), 3) = "MSI" Or Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
-            Right(UCase(Trim(e.Url)), 3) = "DOC" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMA" Or Right(UCase(Trim(e.Url)), 3) = "MPG" Or Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "WMV" Or Right(UCase(Trim(e.Url)), 3) = "WAV" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
-            Right(UCase(Trim(e.Url)), 3) = "GIF" Or Right(UCase(Trim(e.Url)), 3) = "TIF" Or Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
-            Right(UCase(Trim(e.Url)), 3) = "TXT" Or Right(UCase(Trim(e.Url)), 3) = "DOT" Or Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
-            Right(UCase(Trim(e.Url)), 3) = "PDF" Or Right(UCase(Trim(e.Url)), 3) = "DLL" Or Right(UCase(Trim(e.Url)), 3) = "XLS" Then
+        If Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or _
+            Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             If event_count <> 2 Then Exit Sub
             Dim doit As Integer = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
             If doit = MsgBoxResult.Yes Then

@@ -9,15 +9,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Shared Function MailArgument(ByVal url As String) As String
-        Dim arg As String = url.Trim()
-        arg = arg.Replace(Chr(34), "%22")
-        arg = arg.Replace(" ", "%20")
-        arg = arg.Replace(vbTab, "%09")
-        arg = arg.Replace(vbCr, "%0D")
-        arg = arg.Replace(vbLf, "%0A")
-        Return arg
-    End Function
 
     Private Sub HtmlViewer9_Navigating(ByVal sender As Object, ByVal e As OpenNETCF.Windows.Forms.WebBrowserNavigatingEventArgs) Handles HtmlViewer9.Navigating
         event_count = event_count + 1
@@ -27,7 +18,7 @@ Partial Public Class Form1
             'add it to history...
             InsertHistory(Mid(e.Url, 1, 250))
             event_count = 0
-        ElseIf Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Right(UCase(Trim(e.Url)), 3) = "MSI" Or Right(UCase(Trim(e.Url)), 3) = "CAB" Or Right(UCase(Trim(e.Url)), 3) = "DOC" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "EXE" Or Right(UCase(Trim(e.Url)), 3) = "WMA" Or Right(UCase(Trim(e.Url)), 3) = "MPG" Or Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Right(UCase(Trim(e.Url)), 3) = "WMV" Or Right(UCase(Trim(e.Url)), 3) = "WAV" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "GIF" Or Right(UCase(Trim(e.Url)), 3) = "TIF" Or Right(UCase(Trim(e.Url)), 3) = "RTF" Or Right(UCase(Trim(e.Url)), 3) = "TXT" Or Right(UCase(Trim(e.Url)), 3) = "DOT" Or Right(UCase(Trim(e.Url)), 3) = "PPT" Or Right(UCase(Trim(e.Url)), 3) = "PDF" Or Right(UCase(Trim(e.Url)), 3) = "DLL" Or Right(UCase(Trim(e.Url)), 3) = "XLS" Then
+        ElseIf Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             ' The prompt appears only on the second Navigating event counted since the last reset.
             If event_count = 2 Then
                 Dim a As Integer
@@ -51,7 +42,7 @@ Partial Public Class Form1
             'add it to history...
             InsertHistory(Mid(e.Url, 1, 250))
             event_count = 0
-        ElseIf Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Right(UCase(Trim(e.Url)), 3) = "MSI" Or Right(UCase(Trim(e.Url)), 3) = "CAB" Or Right(UCase(Trim(e.Url)), 3) = "DOC" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "EXE" Or Right(UCase(Trim(e.Url)), 3) = "WMA" Or Right(UCase(Trim(e.Url)), 3) = "MPG" Or Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Right(UCase(Trim(e.Url)), 3) = "WMV" Or Right(UCase(Trim(e.Url)), 3) = "WAV" Or Right(UCase(Trim(e.Url)), 3) = "JPG" Or Right(UCase(Trim(e.Url)), 3) = "GIF" Or Right(UCase(Trim(e.Url)), 3) = "TIF" Or Right(UCase(Trim(e.Url)), 3) = "RTF" Or Right(UCase(Trim(e.Url)), 3) = "TXT" Or Right(UCase(Trim(e.Url)), 3) = "DOT" Or Right(UCase(Trim(e.Url)), 3) = "PPT" Or Right(UCase(Trim(e.Url)), 3) = "PDF" Or Right(UCase(Trim(e.Url)), 3) = "DLL" Or Right(UCase(Trim(e.Url)), 3) = "XLS" Then
+        ElseIf Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             ' The prompt appears only on the second Navigating event counted since the last reset.
             If event_count = 2 Then
                 Dim a As Integer
@@ -367,6 +358,7 @@ Partial Public Class Form1
 
     'ACLineStatus: 0 = offline (battery), 1 = online (external power), 2 = backup power, 255 = unknown
     'BatteryFlag: 1 = high, 2 = low, 4 = critical, 8 = charging
+    <StructLayout(LayoutKind.Sequential)>
     Public Class SYSTEM_POWER_STATUS_EX2
         ''' <summary>
         ''' Field order and sizes must match the native structure; fields are marshalled in
@@ -405,6 +397,7 @@ Partial Public Class Form1
     ''' Same layout as the first twelve fields of SYSTEM_POWER_STATUS_EX2; their order and sizes
     ''' must not change.
     ''' </summary>
+    <StructLayout(LayoutKind.Sequential)>
     Public Class SYSTEM_POWER_STATUS_EX
         Public ACLineStatus As Byte
         Public BatteryFlag As Byte
