@@ -195,7 +195,8 @@ Partial Public Class Form1
             ' Bindings on the history grid are dropped before closing, so the grid no longer reads
             ' from the history data while the form shuts down.
             dgHistory.DataBindings.Clear()
-            Me.Close()
+            ' The form closes once Load has finished; closing it inside Load breaks its creation.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End If
     End Sub
 

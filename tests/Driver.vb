@@ -10,12 +10,13 @@ Module Driver
     ''' <summary>
     ''' Empties the history and favorites files, then builds Form1 and lets its Load run.
     ''' </summary>
-    Public Function Start() As pBrowse6_0.Form1
+    Public Function Start(Optional ByVal withHistory As Boolean = True) As pBrowse6_0.Form1
         File.WriteAllText(Path.Combine(Folder, "history.xml"), "<history />")
         File.WriteAllText(Path.Combine(Folder, "favorites.xml"), "<favorites />")
+        If Not withHistory Then File.Delete(Path.Combine(Folder, "history.xml"))
         Dim form As New pBrowse6_0.Form1()
         form.Show()
-        PumpUntil(Function() form.Text <> "" AndAlso Shown(form.HtmlViewer1).Contains("6.1.2"))
+        PumpUntil(Function() form.IsDisposed OrElse Shown(form.HtmlViewer1).Contains("6.1.2"))
         Return form
     End Function
 
@@ -37,3 +38,30 @@ Module Driver
         Return GetType(pBrowse6_0.Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
     End Function
 End Module
+
+''' <summary>
+''' While it lives, answers every message box that the program shows, and keeps their texts.
+''' </summary>
+Public Class MessageBoxes
+    Implements IDisposable
+
+    Public ReadOnly Texts As New List(Of String)
+    Private ReadOnly timer As New Timer With {.Interval = 50}
+
+    Public Sub New(ByVal answer As DialogResult)
+        AddHandler timer.Tick,
+            Sub()
+                For Each box As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                    If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
+                        Texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                        box.DialogResult = answer
+                    End If
+                Next
+            End Sub
+        timer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Dispose()
+    End Sub
+End Class

@@ -11,3 +11,14 @@ Public Class StartTests
         End Using
     End Sub
 End Class
+
+Public Class MissingFileTests
+    <Fact>
+    Public Sub StartWithoutHistoryShowsTheMessageAndClosesTheWindow()
+        Using boxes As New MessageBoxes(DialogResult.OK)
+            Dim form As pBrowse6_0.Form1 = Driver.Start(withHistory:=False)
+            PumpUntil(Function() form.IsDisposed OrElse Not form.Visible)
+            Assert.Contains("missing", Assert.Single(boxes.Texts))
+        End Using
+    End Sub
+End Class
