@@ -18,6 +18,7 @@ Partial Public Class Form1
         currentURL = e.Url
         ' Any tab that finishes loading turns MenuItem26 on.
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -29,6 +30,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
     End Sub
 
     Private Sub HtmlViewer4_Navigated(ByVal sender As System.Object, ByVal e As OpenNETCF.Windows.Forms.WebBrowserNavigatedEventArgs) Handles HtmlViewer4.Navigated
@@ -36,6 +38,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -44,6 +47,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -52,6 +56,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -60,6 +65,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -68,6 +74,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -76,6 +83,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 
@@ -84,6 +92,7 @@ Partial Public Class Form1
         InsertHistory(Mid(e.Url, 1, 250))
         currentURL = e.Url
         MenuItem26.Enabled = True
+        event_count = 0
 
     End Sub
 

@@ -108,7 +108,10 @@ Namespace OpenNETCF.Windows.Forms
         End Sub
 
         Private Sub Loaded(ByVal id As Integer, ByVal url As String, ByVal text As String, ByVal failure As String)
+            ' A load is handled once: Mono may run a pending BeginInvoke again from a nested
+            ' message loop, such as a message box that a handler shows.
             If id <> loadId Then Return
+            loadId += 1
             request = Nothing
             If failure IsNot Nothing Then
                 view.Text = failure

@@ -67,7 +67,7 @@ static void read_power(SYSTEM_POWER_STATUS_EX2 *s)
                 found_battery = 1;
                 if (read_value(dir, entry, "capacity", value, sizeof value))
                     s->base.BatteryLifePercent = (uint8_t)atoi(value);
-                s->base.BatteryFlag = 0xFF;
+                s->base.BatteryFlag = 0;
                 if (read_value(dir, entry, "capacity_level", value, sizeof value)) {
                     if (!strcmp(value, "Full") || !strcmp(value, "High") || !strcmp(value, "Normal"))
                         s->base.BatteryFlag = 0x1;
@@ -76,7 +76,7 @@ static void read_power(SYSTEM_POWER_STATUS_EX2 *s)
                     else if (!strcmp(value, "Critical"))
                         s->base.BatteryFlag = 0x4;
                 }
-                if (s->base.BatteryFlag != 0xFF && read_value(dir, entry, "status", value, sizeof value)
+                if (read_value(dir, entry, "status", value, sizeof value)
                     && !strcmp(value, "Charging"))
                     s->base.BatteryFlag |= 0x8;
                 if (read_value(dir, entry, "voltage_now", value, sizeof value))

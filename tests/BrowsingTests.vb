@@ -200,7 +200,7 @@ Public Class BrowsingTests
 
     <Fact>
     Public Sub AboutShowsTheVersion()
-        Using boxes As New MessageBoxes(DialogResult.OK)
+        Using boxes As New Dialogs(DialogResult.OK)
             form.MenuItem25.PerformClick()
             Assert.Contains("6.1.2", Assert.Single(boxes.Texts))
         End Using

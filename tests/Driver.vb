@@ -40,12 +40,16 @@ Module Driver
 End Module
 
 ''' <summary>
-''' While it lives, answers every message box that the program shows, and keeps their texts.
+''' While it lives, answers every message box that the program shows, and keeps their texts. A
+''' save dialog gets SavePath as its file name and is saved.
 ''' </summary>
-Public Class MessageBoxes
+Public Class Dialogs
     Implements IDisposable
 
     Public ReadOnly Texts As New List(Of String)
+    Public SavePath As String
+    Public BeforeAnswer As Action(Of String) = Sub(text)
+                                               End Sub
     Private ReadOnly timer As New Timer With {.Interval = 50}
 
     Public Sub New(ByVal answer As DialogResult)
@@ -53,8 +57,14 @@ Public Class MessageBoxes
             Sub()
                 For Each box As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                     If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
-                        Texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                        Dim text As String = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+                        Texts.Add(text)
+                        BeforeAnswer(text)
                         box.DialogResult = answer
+                    ElseIf box.Text = "Save As" AndAlso box.Visible Then
+                        Dim controls As Control() = box.Controls.Cast(Of Control)().ToArray()
+                        controls.OfType(Of ComboBox)().First(Function(c) c.Text <> "" AndAlso c.GetType().Name <> "DirComboBox").Text = SavePath
+                        controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
                     End If
                 Next
             End Sub

@@ -15,7 +15,7 @@ End Class
 Public Class MissingFileTests
     <Fact>
     Public Sub StartWithoutHistoryShowsTheMessageAndClosesTheWindow()
-        Using boxes As New MessageBoxes(DialogResult.OK)
+        Using boxes As New Dialogs(DialogResult.OK)
             Dim form As pBrowse6_0.Form1 = Driver.Start(withHistory:=False)
             PumpUntil(Function() form.IsDisposed OrElse Not form.Visible)
             Assert.Contains("missing", Assert.Single(boxes.Texts))
