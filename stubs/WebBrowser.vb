@@ -64,7 +64,9 @@ Namespace OpenNETCF.Windows.Forms
             If request IsNot Nothing Then request.Abort()
         End Sub
 
-        Public Overrides Sub Refresh()
+        ' Shadows, not Overrides: Mono calls Control.Refresh to repaint when a form is enabled or
+        ' disabled, as a dialog does, and a repaint must not load the page again.
+        Public Shadows Sub Refresh()
             Load(Url)
         End Sub
 

@@ -99,6 +99,9 @@ Public Class HandheldTests
         Dim file As String = server.Add("/data.pdf", New Byte() {1, 2, 3}, "application/pdf")
         Using dialogs As New Dialogs(DialogResult.No) With {.SavePath = Path.Combine(scratch, "no.pdf")}
             Go(file, Function() dialogs.Texts.Count = 1)
+            Dim until As DateTime = DateTime.Now.AddSeconds(1)
+            PumpUntil(Function() DateTime.Now > until)
+            Assert.Single(dialogs.Texts)
             Assert.Equal(0, Field(form, "event_count"))
         End Using
         Assert.Empty(Directory.GetFiles(scratch))
