@@ -3,38 +3,11 @@ Imports System.Net
 Imports OpenNETCF.Windows.Forms
 
 Public Class BrowsingTests
-    Implements IDisposable
-
-    Private ReadOnly server As New PageServer()
-    Private ReadOnly form As pBrowse6_0.Form1 = Driver.Start()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Not form.IsDisposed Then form.Dispose()
-        server.Dispose()
-    End Sub
+    Inherits FormTest
 
     Private Function History() As String
         Return File.ReadAllText(Path.Combine(Driver.Folder, "history.xml"))
     End Function
-
-    ' Runs an action and waits until the viewer's DocumentCompleted.
-    Private Sub Loaded(ByVal viewer As WebBrowser, ByVal action As Action)
-        Dim done As Boolean = False
-        Dim handler As WebBrowser.DocumentCompletedEventHandler = Sub(s, e) done = True
-        AddHandler viewer.DocumentCompleted, handler
-        action()
-        PumpUntil(Function() done)
-        RemoveHandler viewer.DocumentCompleted, handler
-    End Sub
-
-    ' Types an address into Open > Go.
-    Private Sub Go(ByVal viewer As WebBrowser, ByVal address As String)
-        Loaded(viewer, Sub()
-                           form.MenuItem5.PerformClick()
-                           form.webaddresstext.Text = address
-                           form.Button3.PerformClick()
-                       End Sub)
-    End Sub
 
     <Fact>
     Public Sub OpenGoLoadsTheAddressInTheCurrentSessionAndHidesThePanel()
@@ -96,9 +69,7 @@ Public Class BrowsingTests
         Dim slow As String = server.Add("/slow.htm", "slow page", delayMs:=1500)
         Dim completed As Boolean = False
         AddHandler form.HtmlViewer1.DocumentCompleted, Sub(s, e) completed = True
-        form.MenuItem5.PerformClick()
-        form.webaddresstext.Text = slow
-        form.Button3.PerformClick()
+        Type(slow)
         form.MenuItem6.PerformClick()
         Dim until As DateTime = DateTime.Now.AddSeconds(2.5)
         PumpUntil(Function() DateTime.Now > until)

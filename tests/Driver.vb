@@ -75,3 +75,39 @@ Public Class Dialogs
         timer.Dispose()
     End Sub
 End Class
+
+''' <summary>
+''' A test that starts Form1 and a page server, and stops both when it ends.
+''' </summary>
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Protected ReadOnly server As New PageServer()
+    Protected ReadOnly form As pBrowse6_0.Form1 = Driver.Start()
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        If Not form.IsDisposed Then form.Dispose()
+        server.Dispose()
+    End Sub
+
+    ' Runs an action and waits until the viewer's DocumentCompleted.
+    Protected Sub Loaded(ByVal viewer As OpenNETCF.Windows.Forms.WebBrowser, ByVal action As Action)
+        Dim done As Boolean = False
+        Dim handler As OpenNETCF.Windows.Forms.WebBrowser.DocumentCompletedEventHandler = Sub(s, e) done = True
+        AddHandler viewer.DocumentCompleted, handler
+        action()
+        PumpUntil(Function() done)
+        RemoveHandler viewer.DocumentCompleted, handler
+    End Sub
+
+    ' Types an address into Open and presses Go.
+    Protected Sub Type(ByVal address As String)
+        form.MenuItem5.PerformClick()
+        form.webaddresstext.Text = address
+        form.Button3.PerformClick()
+    End Sub
+
+    Protected Sub Go(ByVal viewer As OpenNETCF.Windows.Forms.WebBrowser, ByVal address As String)
+        Loaded(viewer, Sub() Type(address))
+    End Sub
+End Class

@@ -6,37 +6,18 @@ Imports OpenNETCF.Windows.Forms
 ''' Mail links, file downloads and the Battery panel.
 ''' </summary>
 Public Class HandheldTests
-    Implements IDisposable
+    Inherits FormTest
 
-    Private ReadOnly server As New PageServer()
-    Private ReadOnly form As pBrowse6_0.Form1 = Driver.Start()
     Private ReadOnly scratch As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
 
     Public Sub New()
         Directory.CreateDirectory(scratch)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Not form.IsDisposed Then form.Dispose()
-        server.Dispose()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         Directory.Delete(scratch, True)
         Environment.SetEnvironmentVariable("POWER_SUPPLY_DIR", Nothing)
-    End Sub
-
-    ' Types an address into Open > Go and waits until the condition holds.
-    Private Sub Go(ByVal address As String, ByVal done As Func(Of Boolean))
-        form.MenuItem5.PerformClick()
-        form.webaddresstext.Text = address
-        form.Button3.PerformClick()
-        PumpUntil(done)
-    End Sub
-
-    Private Sub GoPage(ByVal viewer As WebBrowser, ByVal address As String)
-        Dim done As Boolean = False
-        Dim handler As WebBrowser.DocumentCompletedEventHandler = Sub(s, e) done = True
-        AddHandler viewer.DocumentCompleted, handler
-        Go(address, Function() done)
-        RemoveHandler viewer.DocumentCompleted, handler
     End Sub
 
     ' Lays out a power-supply folder: each entry is "folder/file=value".
@@ -60,7 +41,8 @@ Public Class HandheldTests
     Public Sub MailLinkStartsTheMailProgramAndRecordsHistory()
         Dim outbox As String = "/Windows/outbox.txt"
         Dim before As Integer = If(File.Exists(outbox), File.ReadAllLines(outbox).Length, 0)
-        Go("mailto:a b@example.com", Function() File.Exists(outbox) AndAlso File.ReadAllLines(outbox).Length > before)
+        Type("mailto:a b@example.com")
+        PumpUntil(Function() File.Exists(outbox) AndAlso File.ReadAllLines(outbox).Length > before)
         Assert.Equal("mailto:a%20b@example.com", File.ReadAllLines(outbox).Last())
         Assert.Contains("<URL>mailto:a b@example.com</URL>", File.ReadAllText(Path.Combine(Driver.Folder, "history.xml")))
     End Sub
@@ -69,13 +51,14 @@ Public Class HandheldTests
     Private Sub Download(ByVal viewer As WebBrowser)
         Dim body As Byte() = Enumerable.Range(0, 20000).Select(Function(i) CByte(i Mod 251)).ToArray()
         Dim file As String = server.Add("/files/data.zip", body, "application/zip")
-        GoPage(viewer, server.Add("/a.htm", "page A"))
-        GoPage(viewer, server.Add("/b.htm", "page B"))
+        Go(viewer, server.Add("/a.htm", "page A"))
+        Go(viewer, server.Add("/b.htm", "page B"))
         Dim saved As String = Path.Combine(scratch, "saved.zip")
         Dim progress As Boolean = False
         AddHandler form.Panel5.VisibleChanged, Sub(s, e) progress = progress OrElse form.Panel5.Visible
         Using dialogs As New Dialogs(DialogResult.Yes) With {.SavePath = saved}
-            Go(file, Function() IO.File.Exists(saved) AndAlso Not form.Panel5.Visible)
+            Type(file)
+            PumpUntil(Function() IO.File.Exists(saved) AndAlso Not form.Panel5.Visible)
             Assert.Equal({"Do you wish to download this file?"}, dialogs.Texts)
         End Using
         Assert.Equal(body, IO.File.ReadAllBytes(saved))
@@ -98,7 +81,8 @@ Public Class HandheldTests
     Public Sub DeclinedDownloadSavesNothing()
         Dim file As String = server.Add("/data.pdf", New Byte() {1, 2, 3}, "application/pdf")
         Using dialogs As New Dialogs(DialogResult.No) With {.SavePath = Path.Combine(scratch, "no.pdf")}
-            Go(file, Function() dialogs.Texts.Count = 1)
+            Type(file)
+            PumpUntil(Function() dialogs.Texts.Count = 1)
             Dim until As DateTime = DateTime.Now.AddSeconds(1)
             PumpUntil(Function() DateTime.Now > until)
             Assert.Single(dialogs.Texts)
@@ -111,7 +95,8 @@ Public Class HandheldTests
     Public Sub DownloadFromAServerThatWentAwayShowsTheConnectionMessage()
         Dim file As String = server.Add("/data.txt", New Byte() {1, 2, 3}, "application/octet-stream")
         Using dialogs As New Dialogs(DialogResult.Yes) With {.BeforeAnswer = Sub(text) server.Dispose()}
-            Go(file, Function() dialogs.Texts.Count = 2)
+            Type(file)
+            PumpUntil(Function() dialogs.Texts.Count = 2)
             Assert.Equal({"Do you wish to download this file?", "Web Connection not available"}, dialogs.Texts)
         End Using
     End Sub
