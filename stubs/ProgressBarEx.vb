@@ -128,8 +128,8 @@ Namespace OpenNETCF.Windows.Forms
                 g.FillRectangle(back, ClientRectangle)
             End Using
             Dim range As Integer = Maximum - Minimum
-            Dim fraction As Double = If(range > 0, (Value - Minimum) / range, 0)
-            Dim barWidth As Integer = CInt(Math.Max(0, Math.Min(1, fraction)) * Width)
+            Dim fraction As Double = Math.Max(0, Math.Min(1, If(range > 0, (Value - Minimum) / range, 0)))
+            Dim barWidth As Integer = CInt(fraction * Width)
             If barWidth > 0 AndAlso Height > 0 Then
                 Using bar As New LinearGradientBrush(New Rectangle(0, 0, barWidth, Height), BarColor, BarGradientColor, LinearGradientMode.Vertical)
                     g.FillRectangle(bar, 0, 0, barWidth, Height)
@@ -140,7 +140,7 @@ Namespace OpenNETCF.Windows.Forms
             End Using
             Dim text As String = Nothing
             If ShowPercentValueText Then
-                text = CInt(Math.Max(0, Math.Min(1, fraction)) * 100) & "%"
+                text = CInt(fraction * 100) & "%"
             ElseIf ShowValueText Then
                 text = Value.ToString()
             End If

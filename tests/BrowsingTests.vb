@@ -71,8 +71,7 @@ Public Class BrowsingTests
         AddHandler form.HtmlViewer1.DocumentCompleted, Sub(s, e) completed = True
         Type(slow)
         form.MenuItem6.PerformClick()
-        Dim until As DateTime = DateTime.Now.AddSeconds(2.5)
-        PumpUntil(Function() DateTime.Now > until)
+        Pump(2.5)
         Assert.False(completed)
         Assert.Contains("page A again", Shown(form.HtmlViewer1))
     End Sub

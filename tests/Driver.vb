@@ -34,6 +34,12 @@ Module Driver
         Loop
     End Sub
 
+    ''' <summary>Pumps messages for a while, so that anything pending can happen.</summary>
+    Public Sub Pump(ByVal seconds As Double)
+        Dim until As DateTime = DateTime.Now.AddSeconds(seconds)
+        PumpUntil(Function() DateTime.Now > until)
+    End Sub
+
     Public Function Field(ByVal form As pBrowse6_0.Form1, ByVal name As String) As Object
         Return GetType(pBrowse6_0.Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
     End Function

@@ -83,8 +83,7 @@ Public Class HandheldTests
         Using dialogs As New Dialogs(DialogResult.No) With {.SavePath = Path.Combine(scratch, "no.pdf")}
             Type(file)
             PumpUntil(Function() dialogs.Texts.Count = 1)
-            Dim until As DateTime = DateTime.Now.AddSeconds(1)
-            PumpUntil(Function() DateTime.Now > until)
+            Pump(1)
             Assert.Single(dialogs.Texts)
             Assert.Equal(0, Field(form, "event_count"))
         End Using
