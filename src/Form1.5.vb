@@ -55,6 +55,9 @@ Partial Public Class Form1
         net = New Atomic.CF.Network(True, 5, False, "Synchronizing changes for pBrowse", hModule)
     End Sub
     Private Sub Download(ByVal URL_FilePath As String, ByVal prompt As Boolean, Optional ByRef errortext As String = "")
+        ' Declared outside Try so that a failure can close them and remove the partial file.
+        Dim response As HttpWebResponse = Nothing
+        Dim fsSaveFile As FileStream = Nothing
         Try
             'This code opens a connection to a website and
             ' retrieves the source (html) for use elsewhere
@@ -64,7 +67,7 @@ Partial Public Class Form1
             ' accessed through WebResponse
 
             Dim request As HttpWebRequest = DirectCast(WebRequest.Create(URL_FilePath), HttpWebRequest)
-            Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+            response = DirectCast(request.GetResponse(), HttpWebResponse)
             ' All slashes are removed from the path rather than keeping only the last segment, so
             ' "/files/a.zip" is saved under the name "filesa.zip".
             Dim FileName As String = Replace(response.ResponseUri.LocalPath, "/", "")
@@ -89,13 +92,13 @@ Partial Public Class Form1
                 InputPanel1.Enabled = False
                 'Show progress view
                 Panel5.Visible = True
-                'Set progress bar length to the file length
-                ProgressBar1.Maximum = lCurrentFilePosition
+                'Set progress bar length to the file length; an unknown length (-1) leaves it empty
+                ProgressBar1.Maximum = Math.Max(lCurrentFilePosition, 0)
                 SaveFileDialog1 = Nothing
             End If
 
             ' FileMode.Create truncates any existing file with this name.
-            Dim fsSaveFile As New FileStream(FileName, FileMode.Create)
+            fsSaveFile = New FileStream(FileName, FileMode.Create)
             'create binary writer - used to write to opened file
             Dim bwSaveFile As New BinaryWriter(fsSaveFile)
             'create binary reader - used to read web request response stream
@@ -106,23 +109,26 @@ Partial Public Class Form1
                 'write a specifed number of bytes from the stream into the file
                 ' 4096 seems to be "agreed" size as most web servers also
                 ' use this block size
-                bwSaveFile.Write(bReadFile.ReadBytes(4096))
+                Dim block As Byte() = bReadFile.ReadBytes(4096)
+                bwSaveFile.Write(block)
                 If prompt = True Then
                     'update progress bar by checking the current position in the
                     ' file stream
-                    ProgressBar1.Value = bwSaveFile.BaseStream.Position
+                    ProgressBar1.Value = Math.Min(bwSaveFile.BaseStream.Position, ProgressBar1.Maximum)
                     ' The text shows bytes written against the total, for example "8192/20000"
                     ' after two full blocks of a 20000-byte file.
                     bytecount.Text = bwSaveFile.BaseStream.Position.ToString + "/" + CStr(lCurrentFilePosition)
                     'doesn't reflect immediately
                     bytecount.Refresh()
                 End If
-                'check the current position in the file stream vs the length
-                ' of the file - if same, exit loop
-                If bwSaveFile.BaseStream.Position >= lCurrentFilePosition Then
+                'exit the loop at the end of the response, or once the file stream
+                ' reaches the length of the file when the server gave one
+                If block.Length = 0 Or (lCurrentFilePosition >= 0 And bwSaveFile.BaseStream.Position >= lCurrentFilePosition) Then
                     Exit Do
                 End If
             Loop
+            ' A response that ends before its announced length is a lost connection, not a file.
+            If bwSaveFile.BaseStream.Position < lCurrentFilePosition Then Throw New WebException("Connection closed early")
             'close all open files
             bwSaveFile.Close()
             ' The writer was closed first so its buffered bytes reach the file. Closing it also
@@ -141,12 +147,19 @@ Partial Public Class Form1
             wait.showwaitcursor(False)
         Catch ex As Exception
             wait.showwaitcursor(False)
-            ' Only a WebException fills errortext and shows a message. Any other exception is
-            ' swallowed, errortext keeps the value passed in, and whatever was already written
-            ' stays in the file.
+            ' A failed download keeps no partial file, closes what it opened and says why.
+            If Not fsSaveFile Is Nothing Then
+                fsSaveFile.Close()
+                File.Delete(fsSaveFile.Name)
+            End If
+            If Not response Is Nothing Then response.Close()
+            Panel5.Visible = False
             If TypeOf ex Is WebException Then
                 errortext = "Web Connection not available"
                 MsgBox("Web Connection not available", MsgBoxStyle.Information, "pBrowse")
+            Else
+                errortext = ex.Message
+                MsgBox(ex.Message, MsgBoxStyle.Information, "pBrowse")
             End If
 
         End Try
@@ -361,7 +374,7 @@ Partial Public Class Form1
         InputPanel1.Enabled = True
     End Sub
     Private Sub txtURL_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtURL.LostFocus
-        InputPanel1.Enabled = True
+        InputPanel1.Enabled = False
     End Sub
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         ' Setting htmlsession before the viewer is shown makes Back, Stop, Refresh, Shrink and
@@ -500,6 +513,7 @@ Partial Public Class Form1
     Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
         Panel6.Hide()
         htmlsession = 10
+        Panel3.Hide()
         HideAllHTMLViewers()
         HtmlViewer10.Location = New System.Drawing.Point(0, 0)
         HtmlViewer10.EnableScripting = True

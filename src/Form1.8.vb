@@ -70,13 +70,13 @@ Partial Public Class Form1
     Private Sub cboURL_SelectedValueChanged( _
             ByVal sender As System.Object, ByVal e As System.EventArgs) _
             Handles cboURL.SelectedValueChanged
-        wait.showwaitcursor(True)
         ' MenuItem26 adds currentURL to favorites; it is switched off whenever a new navigation
         ' starts.
         MenuItem26.Enabled = False
         ' Any non-blank text compares greater than "", so only an empty or all-space selection is
-        ' skipped.
+        ' skipped, and only a navigation turns the wait cursor on.
         If Trim(cboURL.SelectedItem) > "" Then
+            wait.showwaitcursor(True)
             Select Case htmlsession
                 Case 1
                     HtmlViewer1.Navigate(cboURL.SelectedItem)
@@ -138,7 +138,8 @@ Partial Public Class Form1
 
         ' Returns 1 on success; True asks the driver for fresh readings instead of cached ones.
         If GetSystemPowerStatusEx(power, True) = 1 Then
-            pbarBackup.Value = power.BackupBatteryLifePercent
+            ' An unknown percentage leaves the bar at the zero set above.
+            If power.BackupBatteryLifePercent <> BATTERY_PERCENTAGE_UNKNOWN Then pbarBackup.Value = power.BackupBatteryLifePercent
             ' The AC status text is set only for English; any other language leaves Label6 blank.
             Select Case lang
 
@@ -169,7 +170,7 @@ Partial Public Class Form1
                 Case Else
                     progressBattery1.BarGradientColor = Color.LightBlue
             End Select
-            progressBattery1.Value = power.BatteryLifePercent
+            If power.BatteryLifePercent <> BATTERY_PERCENTAGE_UNKNOWN Then progressBattery1.Value = power.BatteryLifePercent
         End If
 
         ' Success only when the returned byte count equals the full structure size; a shorter
@@ -267,6 +268,7 @@ Partial Public Class Form1
             TreeView1.Location = New Point(0, 0)
             TreeView1.Show()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Information, "pBrowse")
             Exit Sub
         End Try
     End Sub

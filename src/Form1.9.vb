@@ -212,7 +212,7 @@ Public Class Form1
     End Sub
     Private Sub txtURL_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtURL.LostFocus
 
-        InputPanel1.Enabled = True
+        InputPanel1.Enabled = False
 
     End Sub
     ''' <summary>
@@ -369,6 +369,7 @@ Public Class Form1
     Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
         Dim possession As New System.Drawing.Point
         htmlsession = 10
+        Me.Panel3.Hide()
         HideAllHTMLViewers()
         possession.X = 0
         possession.Y = 0
@@ -568,6 +569,9 @@ Public Class Form1
         numericColumn.NullText = ""
         gridTableStyle.GridColumnStyles.Add(numericColumn)
 
+        ' The style from an earlier call is dropped first; the grid refuses a second one for the
+        ' same table.
+        dgHistory.TableStyles.Clear()
         dgHistory.TableStyles.Add(gridTableStyle)
 
     End Sub
@@ -888,8 +892,8 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Panel3 is moved over the viewer and stays there until a session entry for session 1 to 9 is
-    ''' chosen, which hides it.
+    ''' Panel3 is moved over the viewer and stays there until a session entry is chosen, which
+    ''' hides it.
     ''' </summary>
     Private Sub MenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
         Dim possession As New System.Drawing.Point
@@ -909,9 +913,10 @@ Public Class Form1
     ''' Navigates the current session as soon as an entry is picked; no Go button is needed.
     ''' </summary>
     Private Sub cboURL_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboURL.SelectedValueChanged
-        pBrowse6_0.wait.showwaitcursor(True)
-        ' A cleared or blank selection gives an empty string after Trim, and no navigation starts.
+        ' A cleared or blank selection gives an empty string after Trim, and no navigation starts,
+        ' so the wait cursor is turned on only inside the check.
         If Trim(CStr(cboURL.SelectedItem)) > "" Then
+            pBrowse6_0.wait.showwaitcursor(True)
             Select Case htmlsession
                 Case 1
                     HtmlViewer1.Navigate(CStr(cboURL.SelectedItem))

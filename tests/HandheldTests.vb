@@ -47,10 +47,11 @@ Public Class HandheldTests
         Assert.Contains("<URL>mailto:a b@example.com</URL>", File.ReadAllText(Path.Combine(Driver.Folder, "history.xml")))
     End Sub
 
-    ' Loads two ordinary pages in the session, then a file; answers Yes and saves it.
-    Private Sub Download(ByVal viewer As WebBrowser)
+    ' Loads two ordinary pages in the session, then a file; answers Yes and saves it. The server
+    ' announces the given length, or none when it is "".
+    Private Sub Download(ByVal viewer As WebBrowser, Optional ByVal length As String = "20000")
         Dim body As Byte() = Enumerable.Range(0, 20000).Select(Function(i) CByte(i Mod 251)).ToArray()
-        Dim file As String = server.Add("/files/data.zip", body, "application/zip")
+        Dim file As String = server.Add("/files/data.zip", body, "application/zip", length:=length)
         Go(viewer, server.Add("/a.htm", "page A"))
         Go(viewer, server.Add("/b.htm", "page B"))
         Dim saved As String = Path.Combine(scratch, "saved.zip")
@@ -63,7 +64,7 @@ Public Class HandheldTests
         End Using
         Assert.Equal(body, IO.File.ReadAllBytes(saved))
         Assert.True(progress)
-        Assert.Equal("20000/20000", form.bytecount.Text)
+        Assert.Equal("20000/" & If(length = "", "-1", length), form.bytecount.Text)
     End Sub
 
     <Fact>
@@ -75,6 +76,11 @@ Public Class HandheldTests
     Public Sub FileLinkInSessionTwoAsksAfterOrdinaryPages()
         form.MenuItem14.PerformClick()
         Download(form.HtmlViewer2)
+    End Sub
+
+    <Fact>
+    Public Sub FileOfUnknownLengthIsSavedWhole()
+        Download(form.HtmlViewer1, "")
     End Sub
 
     <Fact>
@@ -90,8 +96,22 @@ Public Class HandheldTests
         Assert.Empty(Directory.GetFiles(scratch))
     End Sub
 
+    ' A file cut short by the server, one saved into a missing folder, and one from a server that
+    ' went away: each says why and leaves no file and no progress panel.
     <Fact>
-    Public Sub DownloadFromAServerThatWentAwayShowsTheConnectionMessage()
+    Public Sub FailedDownloadsSayWhyAndKeepNoFile()
+        Dim missing As String = Path.Combine(scratch, "missing", "saved.zip")
+        For Each attempt As Tuple(Of String, String, String) In {
+                Tuple.Create(server.Add("/short.zip", New Byte(4999) {}, "application/zip", length:="20000"), Path.Combine(scratch, "short.zip"), "Web Connection not available"),
+                Tuple.Create(server.Add("/whole.zip", New Byte(4999) {}, "application/zip"), missing, missing)}
+            Using dialogs As New Dialogs(DialogResult.Yes) With {.SavePath = attempt.Item2}
+                Type(attempt.Item1)
+                PumpUntil(Function() dialogs.Texts.Count = 2)
+                Assert.Contains(attempt.Item3, dialogs.Texts(1))
+            End Using
+            Assert.False(form.Panel5.Visible)
+            Assert.Empty(Directory.GetFileSystemEntries(scratch))
+        Next
         Dim file As String = server.Add("/data.txt", New Byte() {1, 2, 3}, "application/octet-stream")
         Using dialogs As New Dialogs(DialogResult.Yes) With {.BeforeAnswer = Sub(text) server.Dispose()}
             Type(file)
@@ -140,7 +160,7 @@ Public Class HandheldTests
         Assert.Equal("3.9 V ", form.Label9.Text)
         Assert.Equal(3900, form.pbarVolt.Value)
         Assert.Equal("LION battery", form.lblBattery.Text)
-        Assert.Equal(255, form.pbarBackup.Value)
+        Assert.Equal(0, form.pbarBackup.Value)
         Assert.Equal(Atomic.CF.Network.NetIPAddress.ToString(), form.lbl1.Text)
         Assert.Contains(form.lbl2.Text, {"Connected", "Disconnected"})
         form.lbl1.Text = ""
@@ -155,7 +175,7 @@ Public Class HandheldTests
         Power("AC/type=Mains", "AC/online=0")
         LoadSystem()
         Assert.Equal("AC Power Off", form.Label6.Text)
-        Assert.Equal(255, form.progressBattery1.Value)
+        Assert.Equal(0, form.progressBattery1.Value)
         Assert.Equal("Unknown battery chemistry", form.lblBattery.Text)
         Assert.Equal("0 V ", form.Label9.Text)
     End Sub

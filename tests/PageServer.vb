@@ -5,13 +5,14 @@ Imports System.Threading
 
 ''' <summary>
 ''' A small HTTP server on 127.0.0.1 that serves the pages a test gives it. A page may hold its
-''' answer back for a while, so that a load stays pending.
+''' answer back for a while, so that a load stays pending, and may announce another length than
+''' its body's, or none.
 ''' </summary>
 Public Class PageServer
     Implements IDisposable
 
     Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
-    Private ReadOnly pages As New Dictionary(Of String, Tuple(Of String, Byte(), Integer))
+    Private ReadOnly pages As New Dictionary(Of String, Tuple(Of String, Byte(), Integer, String))
 
     Public Sub New()
         listener.Start()
@@ -30,9 +31,10 @@ Public Class PageServer
         Return Add(path, Encoding.UTF8.GetBytes(body), type, delayMs)
     End Function
 
-    Public Function Add(ByVal path As String, ByVal body As Byte(), ByVal type As String, Optional ByVal delayMs As Integer = 0) As String
+    ' length is the Content-Length header's value: Nothing for the body's length, "" for no header.
+    Public Function Add(ByVal path As String, ByVal body As Byte(), ByVal type As String, Optional ByVal delayMs As Integer = 0, Optional ByVal length As String = Nothing) As String
         SyncLock pages
-            pages(path) = Tuple.Create(type, body, delayMs)
+            pages(path) = Tuple.Create(type, body, delayMs, If(length, CStr(body.Length)))
         End SyncLock
         Return Root & path
     End Function
@@ -57,14 +59,14 @@ Public Class PageServer
                 Do While reader.ReadLine() <> ""
                 Loop
                 Dim path As String = If(target.StartsWith("/"), target, New Uri(target).PathAndQuery)
-                Dim page As Tuple(Of String, Byte(), Integer) = Nothing
+                Dim page As Tuple(Of String, Byte(), Integer, String) = Nothing
                 SyncLock pages
                     pages.TryGetValue(path, page)
                 End SyncLock
-                If page Is Nothing Then page = Tuple.Create("text/html", Encoding.ASCII.GetBytes("missing"), 0)
+                If page Is Nothing Then page = Tuple.Create("text/html", Encoding.ASCII.GetBytes("missing"), 0, "7")
                 Thread.Sleep(page.Item3)
                 Dim status As String = If(pages.ContainsKey(path), "200 OK", "404 Not Found")
-                Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Type: " & page.Item1 & vbCrLf & "Content-Length: " & page.Item2.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Type: " & page.Item1 & vbCrLf & If(page.Item4 = "", "", "Content-Length: " & page.Item4 & vbCrLf) & "Connection: close" & vbCrLf & vbCrLf)
                 stream.Write(head, 0, head.Length)
                 stream.Write(page.Item2, 0, page.Item2.Length)
             Catch ex As Exception
