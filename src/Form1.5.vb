@@ -154,13 +154,8 @@ Partial Public Class Form1
             End If
             If Not response Is Nothing Then response.Close()
             Panel5.Visible = False
-            If TypeOf ex Is WebException Then
-                errortext = "Web Connection not available"
-                MsgBox("Web Connection not available", MsgBoxStyle.Information, "pBrowse")
-            Else
-                errortext = ex.Message
-                MsgBox(ex.Message, MsgBoxStyle.Information, "pBrowse")
-            End If
+            errortext = If(TypeOf ex Is WebException, "Web Connection not available", ex.Message)
+            MsgBox(errortext, MsgBoxStyle.Information, "pBrowse")
 
         End Try
     End Sub
