@@ -6,18 +6,8 @@ Imports System.Net.Sockets
 
 Namespace Atomic.CF
     Public Class Network
-        Private ReadOnly notify As Boolean
-        Private ReadOnly interval As Integer
-        Private ReadOnly raise As Boolean
-        Private ReadOnly message As String
-        Private ReadOnly icon As IntPtr
-
+        ' The notification settings are taken and not kept: there is no notification area here.
         Public Sub New(ByVal notify As Boolean, ByVal interval As Integer, ByVal raise As Boolean, ByVal message As String, ByVal icon As IntPtr)
-            Me.notify = notify
-            Me.interval = interval
-            Me.raise = raise
-            Me.message = message
-            Me.icon = icon
         End Sub
 
         Public Property ShowNotification As Boolean
