@@ -107,10 +107,8 @@ Partial Public Class Form1
         ' Any address containing "@" anywhere is handed to the mail program, not just mailto
         ' links.
         If InStr(e.Url, "@") > 0 Then
-            Dim pname As String = "\Windows\TMAIL.EXE"
             ' The address is escaped first so it goes to the mail program as a single argument.
-            Dim args As String = MailArgument(e.Url)
-            OpenNETCF.Diagnostics.Process.Start(pname, args)
+            OpenNETCF.Diagnostics.Process.Start("\Windows\TMAIL.EXE", MailArgument(e.Url))
             ' A mail address is recorded in history here, at navigation time.
             InsertHistory(Mid(e.Url, 1, 250))
             event_count = 0
@@ -118,9 +116,8 @@ Partial Public Class Form1
             ' The prompt appears only when this is the second counted navigation since the last
             ' reset. On any other count nothing happens and the counter keeps its value.
             If event_count = 2 Then
-                ' Style 4 shows Yes and No buttons. A return of 6 means Yes.
-                x = MsgBox("Do you wish to download this file?", 4)
-                If x = 6 Then
+                x = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
+                If x = vbYes Then
                     Download(e.Url, True, "")
                     event_count = 0
                 Else
@@ -150,15 +147,13 @@ Partial Public Class Form1
         event_count += 1
         Dim x As Integer
         If InStr(e.Url, "@") > 0 Then
-            Dim pname As String = "\Windows\TMAIL.EXE"
-            Dim args As String = MailArgument(e.Url)
-            OpenNETCF.Diagnostics.Process.Start(pname, args)
+            OpenNETCF.Diagnostics.Process.Start("\Windows\TMAIL.EXE", MailArgument(e.Url))
             InsertHistory(Mid(e.Url, 1, 250))
             event_count = 0
         ElseIf Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             If event_count = 2 Then
-                x = MsgBox("Do you wish to download this file?", 4)
-                If x = 6 Then
+                x = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
+                If x = vbYes Then
                     Download(e.Url, True, "")
                     event_count = 0
                 Else
@@ -177,15 +172,13 @@ Partial Public Class Form1
         event_count += 1
         Dim x As Integer
         If InStr(e.Url, "@") > 0 Then
-            Dim pname As String = "\Windows\TMAIL.EXE"
-            Dim args As String = MailArgument(e.Url)
-            OpenNETCF.Diagnostics.Process.Start(pname, args)
+            OpenNETCF.Diagnostics.Process.Start("\Windows\TMAIL.EXE", MailArgument(e.Url))
             InsertHistory(Mid(e.Url, 1, 250))
             event_count = 0
         ElseIf Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             If event_count = 2 Then
-                x = MsgBox("Do you wish to download this file?", 4)
-                If x = 6 Then
+                x = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
+                If x = vbYes Then
                     Download(e.Url, True, "")
                     event_count = 0
                 Else
@@ -204,15 +197,13 @@ Partial Public Class Form1
         event_count += 1
         Dim x As Integer
         If InStr(e.Url, "@") > 0 Then
-            Dim pname As String = "\Windows\TMAIL.EXE"
-            Dim args As String = MailArgument(e.Url)
-            OpenNETCF.Diagnostics.Process.Start(pname, args)
+            OpenNETCF.Diagnostics.Process.Start("\Windows\TMAIL.EXE", MailArgument(e.Url))
             InsertHistory(Mid(e.Url, 1, 250))
             event_count = 0
         ElseIf Strings.Right(UCase(Trim(e.Url)), 3) = "ZIP" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MSI" Or Strings.Right(UCase(Trim(e.Url)), 3) = "CAB" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOC" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "EXE" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMA" Or Strings.Right(UCase(Trim(e.Url)), 3) = "MPG" Or Strings.Right(UCase(Trim(e.Url)), 4) = "MPEG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WMV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "WAV" Or Strings.Right(UCase(Trim(e.Url)), 3) = "JPG" Or Strings.Right(UCase(Trim(e.Url)), 3) = "GIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TIF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "RTF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "TXT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DOT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PPT" Or Strings.Right(UCase(Trim(e.Url)), 3) = "PDF" Or Strings.Right(UCase(Trim(e.Url)), 3) = "DLL" Or Strings.Right(UCase(Trim(e.Url)), 3) = "XLS" Then
             If event_count = 2 Then
-                x = MsgBox("Do you wish to download this file?", 4)
-                If x = 6 Then
+                x = MsgBox("Do you wish to download this file?", MsgBoxStyle.YesNo)
+                If x = vbYes Then
                     Download(e.Url, True, "")
                     event_count = 0
                 Else
