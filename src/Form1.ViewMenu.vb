@@ -146,11 +146,11 @@ Partial Public Class Form1
                 ''''''''''''' english
                 Case Is = "English (Default)"
                     Select Case power.ACLineStatus
-                        Case &H0
+                        Case AC_LINE_OFFLINE
                             Label6.Text = "AC Power Off"
-                        Case &H1
+                        Case AC_LINE_ONLINE
                             Label6.Text = "AC Power On"
-                        Case &H2
+                        Case AC_LINE_BACKUP_POWER
                             Label6.Text = "AC Power backup"
                         Case Else
                             Label6.Text = "AC Power status unknown"
@@ -159,13 +159,13 @@ Partial Public Class Form1
             ' Flags are matched as single values, so a combination such as 9 (high plus charging)
             ' falls to Else and shows light blue.
             Select Case power.BatteryFlag
-                Case &H1
+                Case BATTERY_FLAG_HIGH
                     progressBattery1.BarGradientColor = Color.LightBlue
-                Case &H2
+                Case BATTERY_FLAG_LOW
                     progressBattery1.BarGradientColor = Color.Yellow
-                Case &H4
+                Case BATTERY_FLAG_CRITICAL
                     progressBattery1.BarGradientColor = Color.Red
-                Case &H8
+                Case BATTERY_FLAG_CHARGING
                     progressBattery1.BarGradientColor = Color.LimeGreen
                 Case Else
                     progressBattery1.BarGradientColor = Color.LightBlue
@@ -182,28 +182,28 @@ Partial Public Class Form1
             pbarVolt.Value = power_ex2.BatteryVoltage
 
             Select Case power_ex2.BatteryChemistry
-                Case &H1
+                Case BATTERY_CHEMISTRY_ALKALINE
                     lblBattery.Text = "Alkaline battery"
-                Case &H2
+                Case BATTERY_CHEMISTRY_NICD
                     lblBattery.Text = "NICD battery"
-                Case &H3
+                Case BATTERY_CHEMISTRY_NIMH
                     lblBattery.Text = "NIMH battery"
-                Case &H4
+                Case BATTERY_CHEMISTRY_LION
                     lblBattery.Text = "LION battery"
-                Case &H5
+                Case BATTERY_CHEMISTRY_LIPOLY
                     lblBattery.Text = "LIPOLY battery"
                 Case Else
                     lblBattery.Text = "Unknown battery chemistry"
             End Select
             'set ext power color
             Select Case power_ex2.BatteryFlag
-                Case &H1
+                Case BATTERY_FLAG_HIGH
                     pbarVolt.BarGradientColor = Color.LightBlue
-                Case &H2
+                Case BATTERY_FLAG_LOW
                     pbarVolt.BarGradientColor = Color.Yellow
-                Case &H4
+                Case BATTERY_FLAG_CRITICAL
                     pbarVolt.BarGradientColor = Color.Red
-                Case &H8
+                Case BATTERY_FLAG_CHARGING
                     pbarVolt.BarGradientColor = Color.LimeGreen
                 Case Else
                     pbarVolt.BarGradientColor = Color.LightBlue
@@ -274,7 +274,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem25.Click
-        MsgBox("pBrowse " & ReleaseVersion & Chr(13) & "Ó2004 Sample Vendor", MsgBoxStyle.OKOnly, "About")
+        MsgBox("pBrowse " & ReleaseVersion & vbCr & "Ó2004 Sample Vendor", MsgBoxStyle.OKOnly, "About")
     End Sub
     Private Sub MenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem26.Click
         ' Favorites keep only the first 250 characters of the current URL, as history does.
