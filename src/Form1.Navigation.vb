@@ -42,12 +42,9 @@ Partial Public Class Form1
         wait.showwaitcursor(False)
 
         'This setting is needed in order to work around the invalid Network Unavailable event
-        Dim myassem As Assembly
         Dim strPath As String
         Dim hModule As IntPtr
-        myassem = System.Reflection.Assembly.GetExecutingAssembly()
-        Dim mods As [Module]() = myassem.GetModules()
-        strPath = mods(0).FullyQualifiedName
+        strPath = System.Reflection.Assembly.GetExecutingAssembly().GetModules()(0).FullyQualifiedName
         ' This takes one icon from the running executable's own file, located through the
         ' assembly's first module. The handle returned in hModule is passed to the network object
         ' below.
@@ -72,7 +69,7 @@ Partial Public Class Form1
             ' "/files/a.zip" is saved under the name "filesa.zip".
             Dim FileName As String = Replace(response.ResponseUri.LocalPath, "/", "")
             'get length of file in bytes (size)
-            Dim lCurrentFilePosition As Long = response.ContentLength
+            Dim lFileLength As Long = response.ContentLength
             ' Without a prompt no dialog or progress panel is used, and the file is created under
             ' the name derived above.
             If prompt = True Then
@@ -93,7 +90,7 @@ Partial Public Class Form1
                 'Show progress view
                 Panel5.Visible = True
                 'Set progress bar length to the file length; an unknown length (-1) leaves it empty
-                ProgressBar1.Maximum = Math.Max(lCurrentFilePosition, 0)
+                ProgressBar1.Maximum = Math.Max(lFileLength, 0)
                 SaveFileDialog1 = Nothing
             End If
 
@@ -117,18 +114,18 @@ Partial Public Class Form1
                     ProgressBar1.Value = Math.Min(bwSaveFile.BaseStream.Position, ProgressBar1.Maximum)
                     ' The text shows bytes written against the total, for example "8192/20000"
                     ' after two full blocks of a 20000-byte file.
-                    bytecount.Text = bwSaveFile.BaseStream.Position.ToString + "/" + CStr(lCurrentFilePosition)
+                    bytecount.Text = bwSaveFile.BaseStream.Position.ToString + "/" + CStr(lFileLength)
                     'doesn't reflect immediately
                     bytecount.Refresh()
                 End If
                 'exit the loop at the end of the response, or once the file stream
                 ' reaches the length of the file when the server gave one
-                If block.Length = 0 Or (lCurrentFilePosition >= 0 And bwSaveFile.BaseStream.Position >= lCurrentFilePosition) Then
+                If block.Length = 0 Or (lFileLength >= 0 And bwSaveFile.BaseStream.Position >= lFileLength) Then
                     Exit Do
                 End If
             Loop
             ' A response that ends before its announced length is a lost connection, not a file.
-            If bwSaveFile.BaseStream.Position < lCurrentFilePosition Then Throw New WebException("Connection closed early")
+            If bwSaveFile.BaseStream.Position < lFileLength Then Throw New WebException("Connection closed early")
             'close all open files
             bwSaveFile.Close()
             ' The writer was closed first so its buffered bytes reach the file. Closing it also
@@ -640,7 +637,7 @@ Partial Public Class Form1
         'Col Header position 0 in datatable corresponds to the first grid column (i.e. 'URL').
         ColHeader = dtHistory.Columns(0).ColumnName
         'Encapsulates the key value of "URL" and then stores it with the URL text
-        drHistory(ColHeader) = URL.ToString.Trim()
+        drHistory(ColHeader) = URL.Trim()
         'stores the datetime value of when the html was loaded with date column header
         ColHeader = dtHistory.Columns(1).ColumnName
         ' DateTime.Now.ToString uses the device's current culture, so the stored date format
@@ -684,7 +681,7 @@ Partial Public Class Form1
         drFavorites = dtFavorites.NewRow()
         ColHeader = dtFavorites.Columns(0).ColumnName
 
-        drFavorites(ColHeader) = url.ToString.Trim()
+        drFavorites(ColHeader) = url.Trim()
 
         ColHeader = dtFavorites.Columns(1).ColumnName
         drFavorites(ColHeader) = DateTime.Now.ToString()
