@@ -222,17 +222,14 @@ Public Class Form1
     ''' viewer 1 at startup has ClearType from Form1_Load but scripting at its designer default.
     ''' </summary>
     Private Sub MenuItem13_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 1
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer1.Location = possession
+        HtmlViewer1.Location = New System.Drawing.Point(0, 0)
         HtmlViewer1.EnableScripting = True
         HtmlViewer1.EnableClearType = True
-        htmlviewer1.Show()
-        htmlviewer1.Enabled = True
+        HtmlViewer1.Show()
+        HtmlViewer1.Enabled = True
     End Sub
 
     ''' <summary>
@@ -245,138 +242,108 @@ Public Class Form1
         Me.dgHistory.DataBindings.Clear()
         LoadURLList(Me.cboURL)
         Me.InputPanel1.Enabled = True
-        Dim possession As New System.Drawing.Point
-        possession.X = 0
-        possession.Y = 0
-        Me.Panel2.Location = possession
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
         Me.Panel3.Hide()
         Me.Panel2.Show()
         pBrowse6_0.wait.showwaitcursor(False)
     End Sub
 
     Private Sub MenuItem15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem15.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 3
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer3.Location = possession
+        HtmlViewer3.Location = New System.Drawing.Point(0, 0)
         HtmlViewer3.EnableScripting = True
         HtmlViewer3.EnableClearType = True
-        htmlviewer3.Show()
+        HtmlViewer3.Show()
         HtmlViewer3.Enabled = True
     End Sub
 
     Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 2
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer2.Location = possession
+        HtmlViewer2.Location = New System.Drawing.Point(0, 0)
         HtmlViewer2.EnableScripting = True
         HtmlViewer2.EnableClearType = True
-        htmlviewer2.Show()
-        htmlviewer2.Enabled = True
+        HtmlViewer2.Show()
+        HtmlViewer2.Enabled = True
     End Sub
 
     Private Sub MenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem16.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 4
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer4.Location = possession
+        HtmlViewer4.Location = New System.Drawing.Point(0, 0)
         HtmlViewer4.EnableScripting = True
         HtmlViewer4.EnableClearType = True
-        htmlviewer4.Show()
+        HtmlViewer4.Show()
         HtmlViewer4.Enabled = True
     End Sub
 
     Private Sub MenuItem17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem17.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 5
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer5.Location = possession
+        HtmlViewer5.Location = New System.Drawing.Point(0, 0)
         HtmlViewer5.EnableScripting = True
         HtmlViewer5.EnableClearType = True
-        htmlviewer5.Show()
+        HtmlViewer5.Show()
         HtmlViewer5.Enabled = True
     End Sub
 
     Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem18.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 6
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer6.Location = possession
+        HtmlViewer6.Location = New System.Drawing.Point(0, 0)
         HtmlViewer6.EnableScripting = True
         HtmlViewer6.EnableClearType = True
-        htmlviewer6.Show()
+        HtmlViewer6.Show()
         HtmlViewer6.Enabled = True
     End Sub
 
     Private Sub MenuItem19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem19.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 7
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer7.Location = possession
+        HtmlViewer7.Location = New System.Drawing.Point(0, 0)
         HtmlViewer7.EnableScripting = True
         HtmlViewer7.EnableClearType = True
-        htmlviewer7.Show()
+        HtmlViewer7.Show()
         HtmlViewer7.Enabled = True
     End Sub
 
     Private Sub MenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem20.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 8
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer8.Location = possession
+        HtmlViewer8.Location = New System.Drawing.Point(0, 0)
         HtmlViewer8.EnableScripting = True
         HtmlViewer8.EnableClearType = True
-        htmlviewer8.Show()
+        HtmlViewer8.Show()
         HtmlViewer8.Enabled = True
     End Sub
 
     Private Sub MenuItem21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem21.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 9
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer9.Location = possession
+        HtmlViewer9.Location = New System.Drawing.Point(0, 0)
         HtmlViewer9.EnableScripting = True
         HtmlViewer9.EnableClearType = True
-        htmlviewer9.Show()
+        HtmlViewer9.Show()
         HtmlViewer9.Enabled = True
     End Sub
 
     Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
-        Dim possession As New System.Drawing.Point
         htmlsession = 10
         Me.Panel3.Hide()
         HideAllHTMLViewers()
-        possession.X = 0
-        possession.Y = 0
-        HtmlViewer10.Location = possession
+        HtmlViewer10.Location = New System.Drawing.Point(0, 0)
         HtmlViewer10.EnableScripting = True
         HtmlViewer10.EnableClearType = True
-        htmlviewer10.Show()
+        HtmlViewer10.Show()
         HtmlViewer10.Enabled = True
     End Sub
 
@@ -505,7 +472,7 @@ Public Class Form1
         ' the same columns by the names "URL" and "CREATE_DATE", so the schema has to keep both
         ' that order and those names.
         colName = tbl.Columns(0).ColumnName
-        myRow(colName) = URL.ToString.Trim()
+        myRow(colName) = URL.Trim()
         colName = tbl.Columns(1).ColumnName
         ' The time is stored as text in the device's current culture format, so the grid shows and
         ' orders it as a string, not as a date.
@@ -562,12 +529,12 @@ Public Class Form1
         stringColumn.NullText = ""
         gridTableStyle.GridColumnStyles.Add(stringColumn)
 
-        Dim numericColumn As New System.Windows.Forms.DataGridTextBoxColumn
-        numericColumn.MappingName = "CREATE_DATE"
-        numericColumn.HeaderText = "CREATE_DATE"
-        numericColumn.Width = 100
-        numericColumn.NullText = ""
-        gridTableStyle.GridColumnStyles.Add(numericColumn)
+        Dim dateColumn As New System.Windows.Forms.DataGridTextBoxColumn
+        dateColumn.MappingName = "CREATE_DATE"
+        dateColumn.HeaderText = "CREATE_DATE"
+        dateColumn.Width = 100
+        dateColumn.NullText = ""
+        gridTableStyle.GridColumnStyles.Add(dateColumn)
 
         ' The style from an earlier call is dropped first; the grid refuses a second one for the
         ' same table.
@@ -896,10 +863,7 @@ Public Class Form1
     ''' hides it.
     ''' </summary>
     Private Sub MenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
-        Dim possession As New System.Drawing.Point
-        possession.X = 0
-        possession.Y = 0
-        Me.Panel3.Location = possession
+        Me.Panel3.Location = New System.Drawing.Point(0, 0)
         Panel3.Show()
         RefreshHistory()
 
